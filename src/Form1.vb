@@ -24,7 +24,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize, MyBase.Load
         '背景變大時，按鈕仍在視窗下方的左右兩角
         Button1.Top = Me.Height - Button1.Height * 2.2
         ' For a width of 125, 12.5 rounds to 12 when assigned, which matches the designer's left
