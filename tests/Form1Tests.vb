@@ -34,7 +34,7 @@ Public Class Form1Tests
     End Function
 
     <Fact>
-    Public Sub LoadTilesThePictureAfterShowingItsPath()
+    Public Sub LoadTilesTheChosenPicture()
         Dim target = Path.Combine(Folder, "in.bmp")
         Using bmp As New Bitmap(5, 3)
             bmp.SetPixel(4, 2, Color.FromArgb(255, 10, 200, 30))
