@@ -17,9 +17,13 @@ Public Class Form1
             Dim str As System.IO.Stream = OpenFileDialog1.OpenFile()
             '輸出檔案
             If Not (str Is Nothing) Then
-                ' The stream stays open because a Bitmap made from a stream needs it for as long
-                ' as the image is used.
-                Me.BackgroundImage = New System.Drawing.Bitmap(str)
+                ' A Bitmap made from a stream needs it for as long as the image is used, so the
+                ' background is a copy; the stream, that Bitmap and the previous background are
+                ' released, and the file can be saved over.
+                Using img As New System.Drawing.Bitmap(str), old As Image = Me.BackgroundImage
+                    Me.BackgroundImage = New System.Drawing.Bitmap(img)
+                End Using
+                str.Close()
             End If
         End If
     End Sub

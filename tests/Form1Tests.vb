@@ -47,6 +47,14 @@ Public Class Form1Tests
             Assert.Equal(ImageLayout.Tile, form.BackgroundImageLayout)
             Assert.Equal(New Size(5, 3), form.BackgroundImage.Size)
             Assert.Equal(Color.FromArgb(255, 10, 200, 30), CType(form.BackgroundImage, Bitmap).GetPixel(4, 2))
+            ' The loaded file is not held open, so the background can be saved over it (with no
+            ' overwrite prompt, as the timer answers one dialog at a time).
+            form.SaveFileDialog1.FileName = target
+            form.SaveFileDialog1.OverwritePrompt = False
+            Answer(form, form.Button2, 2)
+            Using saved As New Bitmap(target)
+                Assert.Equal(Color.FromArgb(255, 10, 200, 30), saved.GetPixel(4, 2))
+            End Using
         End Using
     End Sub
 
